@@ -32,6 +32,24 @@ Public Class Form1Tests
         CType(form.Controls(name), Button).PerformClick()
     End Sub
 
+    Private Shared Function DefaultDesktop() As Microsoft.Win32.RegistryKey
+        Return Microsoft.Win32.Registry.Users.CreateSubKey(".Default\Control Panel\Desktop")
+    End Function
+
+    Private Shared Sub SetScreensaverValues()
+        Using key = DefaultDesktop()
+            For Each name In {"SCRNSAVE.EXE", "ScreenSaveActive", "ScreenSaveIsSecure", "ScreenSaveTimeOut"}
+                key.SetValue(name, "1")
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function ScreensaverValueCount() As Integer
+        Using key = DefaultDesktop()
+            Return key.GetValueNames().Intersect({"SCRNSAVE.EXE", "ScreenSaveActive", "ScreenSaveIsSecure", "ScreenSaveTimeOut"}).Count()
+        End Using
+    End Function
+
     Private Function InSystem32(name As String) As String
         Return IO.Path.Combine(windir, "System32", name)
     End Function
@@ -59,5 +77,70 @@ Public Class Form1Tests
         Shown()
         Click("Button2")
         Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub InstallWritesFilesAndKeepsAnExistingDll()
+        IO.File.WriteAllText(InSystem32("Interop.WMPLib.dll"), "mine")
+        IO.File.WriteAllText(InSystem32("W8Clockv2Settings.exe"), "old")
+        Shown()
+        Click("btncontinue")
+        Assert.Equal("mine", IO.File.ReadAllText(InSystem32("Interop.WMPLib.dll")))
+        Assert.Contains("Stand-in", IO.File.ReadAllText(InSystem32("AxInterop.WMPLib.dll")))
+        Assert.Contains("Stand-in", IO.File.ReadAllText(InSystem32("W8Clockv2.scr")))
+        Assert.NotEqual("old", IO.File.ReadAllText(InSystem32("W8Clockv2Settings.exe")))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveV1OptionDeletesV1FilesOnlyWhenChecked()
+        Dim v1Files = {"W8Clock.scr", "W8ClockSettings.exe", "W8ClockSettings.txt"}
+        For Each name In v1Files
+            IO.File.WriteAllText(InSystem32(name), "v1")
+        Next
+        Shown()
+        Click("btncontinue")
+        Assert.All(v1Files, Sub(name) Assert.True(IO.File.Exists(InSystem32(name))))
+        CType(form.Controls("CheckBox2"), CheckBox).Checked = True
+        Click("btncontinue")
+        Assert.All(v1Files, Sub(name) Assert.False(IO.File.Exists(InSystem32(name))))
+    End Sub
+
+    <Fact>
+    Public Sub ScreensaverOptionSetsScrnsaveExeAndWithV1OptionClearsDefaultValues()
+        SetScreensaverValues()
+        Try
+            Shown()
+            CType(form.Controls("chksetup"), CheckBox).Checked = True
+            CType(form.Controls("CheckBox2"), CheckBox).Checked = True
+            Click("btncontinue")
+            Assert.Equal(windir & "\System32\W8Clockv2.scr", Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Control Panel\Desktop", "SCRNSAVE.EXE", Nothing))
+            Assert.Equal(0, ScreensaverValueCount())
+        Finally
+            Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
+                If key IsNot Nothing Then key.DeleteValue("SCRNSAVE.EXE", False)
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UninstallRemovesFilesAndDefaultValues()
+        Shown()
+        Click("Button1")
+        Dim installed = {"W8Clockv2.scr", "W8Clockv2Settings.exe", "W8Clockv2Settings.txt", "AxInterop.WMPLib.dll", "Interop.WMPLib.dll"}
+        For Each name In installed
+            IO.File.WriteAllText(InSystem32(name), "v2")
+        Next
+        SetScreensaverValues()
+        Click("Button1")
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(windir, "System32")))
+        Assert.Equal(0, ScreensaverValueCount())
+    End Sub
+
+    <Fact>
+    Public Sub InstallOn64BitWritesIntoSysWow64()
+        Shown("64 Bit")
+        Click("btncontinue")
+        Assert.True(IO.File.Exists(IO.Path.Combine(windir, "SysWOW64", "W8Clockv2.scr")))
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(windir, "System32")))
     End Sub
 End Class
