@@ -1,5 +1,3 @@
-Imports W8Clockv2_Installer_Uninstaller
-
 ''' <summary>
 ''' Drives Form1 as a user would, with windir pointing at a temporary folder that has System32 and
 ''' SysWOW64.
@@ -21,12 +19,11 @@ Public Class Form1Tests
         IO.Directory.Delete(windir, True)
     End Sub
 
-    Private Function Shown(Optional textBox2 As String = "") As Form1
+    Private Sub ShowForm(Optional textBox2 As String = "")
         form = New Form1()
         form.Controls("TextBox2").Text = textBox2
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     Private Sub Click(name As String)
         CType(form.Controls(name), Button).PerformClick()
@@ -56,7 +53,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub StartLoadsResourcesAndPicks32Bit()
-        Shown()
+        ShowForm()
         Assert.NotNull(form.Icon)
         Assert.NotNull(form.Controls("PictureBox1").BackgroundImage)
         Assert.NotNull(form.Controls("PictureBox2").BackgroundImage)
@@ -67,14 +64,14 @@ Public Class Form1Tests
     <Fact>
     Public Sub LoadLocksOptionsWhenV2IsInstalled()
         IO.File.WriteAllText(InSystem32("W8Clockv2.scr"), "")
-        Shown()
+        ShowForm()
         Assert.False(form.Controls("CheckBox2").Enabled)
         Assert.False(form.Controls("chksetup").Enabled)
     End Sub
 
     <Fact>
     Public Sub CloseEndsTheApplication()
-        Shown()
+        ShowForm()
         Click("Button2")
         Assert.True(form.IsDisposed)
     End Sub
@@ -83,7 +80,7 @@ Public Class Form1Tests
     Public Sub InstallWritesFilesAndKeepsAnExistingDll()
         IO.File.WriteAllText(InSystem32("Interop.WMPLib.dll"), "mine")
         IO.File.WriteAllText(InSystem32("W8Clockv2Settings.exe"), "old")
-        Shown()
+        ShowForm()
         Click("btncontinue")
         Assert.Equal("mine", IO.File.ReadAllText(InSystem32("Interop.WMPLib.dll")))
         Assert.Contains("Stand-in", IO.File.ReadAllText(InSystem32("AxInterop.WMPLib.dll")))
@@ -97,7 +94,7 @@ Public Class Form1Tests
         For Each name In v1Files
             IO.File.WriteAllText(InSystem32(name), "v1")
         Next
-        Shown()
+        ShowForm()
         Click("btncontinue")
         Assert.All(v1Files, Sub(name) Assert.True(IO.File.Exists(InSystem32(name))))
         CType(form.Controls("CheckBox2"), CheckBox).Checked = True
@@ -109,7 +106,7 @@ Public Class Form1Tests
     Public Sub ScreensaverOptionSetsScrnsaveExeAndWithV1OptionClearsDefaultValues()
         SetScreensaverValues()
         Try
-            Shown()
+            ShowForm()
             CType(form.Controls("chksetup"), CheckBox).Checked = True
             CType(form.Controls("CheckBox2"), CheckBox).Checked = True
             Click("btncontinue")
@@ -124,7 +121,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub UninstallRemovesFilesAndDefaultValues()
-        Shown()
+        ShowForm()
         Click("Button1")
         Dim installed = {"W8Clockv2.scr", "W8Clockv2Settings.exe", "W8Clockv2Settings.txt", "AxInterop.WMPLib.dll", "Interop.WMPLib.dll"}
         For Each name In installed
@@ -138,7 +135,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub InstallOn64BitWritesIntoSysWow64()
-        Shown("64 Bit")
+        ShowForm("64 Bit")
         Click("btncontinue")
         Assert.True(IO.File.Exists(IO.Path.Combine(windir, "SysWOW64", "W8Clockv2.scr")))
         Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(windir, "System32")))
