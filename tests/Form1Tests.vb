@@ -29,13 +29,15 @@ Public Class Form1Tests
         CType(form.Controls(name), Button).PerformClick()
     End Sub
 
+    Private Shared ReadOnly ScreensaverValues As String() = {"SCRNSAVE.EXE", "ScreenSaveActive", "ScreenSaveIsSecure", "ScreenSaveTimeOut"}
+
     Private Shared Function DefaultDesktop() As Microsoft.Win32.RegistryKey
         Return Microsoft.Win32.Registry.Users.CreateSubKey(".Default\Control Panel\Desktop")
     End Function
 
     Private Shared Sub SetScreensaverValues()
         Using key = DefaultDesktop()
-            For Each name In {"SCRNSAVE.EXE", "ScreenSaveActive", "ScreenSaveIsSecure", "ScreenSaveTimeOut"}
+            For Each name In ScreensaverValues
                 key.SetValue(name, "1")
             Next
         End Using
@@ -43,7 +45,7 @@ Public Class Form1Tests
 
     Private Shared Function ScreensaverValueCount() As Integer
         Using key = DefaultDesktop()
-            Return key.GetValueNames().Intersect({"SCRNSAVE.EXE", "ScreenSaveActive", "ScreenSaveIsSecure", "ScreenSaveTimeOut"}).Count()
+            Return key.GetValueNames().Intersect(ScreensaverValues).Count()
         End Using
     End Function
 
