@@ -191,64 +191,68 @@ Public Class Form1
 
     ''' <summary>
     ''' Removes the v2 files and the shared interop DLLs, then clears the screensaver values under
-    ''' HKEY_USERS\.Default. Nothing here catches exceptions, so a failed delete stops every later
-    ''' step.
+    ''' HKEY_CURRENT_USER, where Install sets SCRNSAVE.EXE. A failed step shows a message and stops
+    ''' every later step.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        If TextBox2.Text.Contains("64 Bit") Then
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2.scr") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2.scr")
+        Try
+            If TextBox2.Text.Contains("64 Bit") Then
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2.scr") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2.scr")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.exe") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.exe")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.txt") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.txt")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\AxInterop.WMPLib.dll") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\AxInterop.WMPLib.dll")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\Interop.WMPLib.dll") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\Interop.WMPLib.dll")
+                End If
+            ElseIf TextBox2.Text.Contains("32 Bit") Then
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2.scr") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2.scr")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.exe") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.exe")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.txt") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.txt")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\AxInterop.WMPLib.dll") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\AxInterop.WMPLib.dll")
+                End If
+                If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\Interop.WMPLib.dll") Then
+                    IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\Interop.WMPLib.dll")
+                End If
             End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.exe") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.exe")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.txt") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\W8Clockv2Settings.txt")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\AxInterop.WMPLib.dll") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\AxInterop.WMPLib.dll")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\Interop.WMPLib.dll") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\SysWOW64\Interop.WMPLib.dll")
-            End If
-        ElseIf TextBox2.Text.Contains("32 Bit") Then
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2.scr") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2.scr")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.exe") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.exe")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.txt") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\W8Clockv2Settings.txt")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\AxInterop.WMPLib.dll") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\AxInterop.WMPLib.dll")
-            End If
-            If IO.File.Exists(System.Environment.GetEnvironmentVariable("windir") & "\System32\Interop.WMPLib.dll") Then
-                IO.File.Delete(System.Environment.GetEnvironmentVariable("windir") & "\System32\Interop.WMPLib.dll")
-            End If
-        End If
 
-        ' The same clearing as the v1 removal, but it runs on both the 32 Bit and 64 Bit paths and
-        ' does not depend on chksetup.
-        Dim key As Microsoft.Win32.RegistryKey
-        key = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True)
-        If key Is Nothing Then
-        Else
-            Dim keyValue As Object = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True).GetValue("SCRNSAVE.EXE")
-            If keyValue Is Nothing Then
+            ' The same clearing as the v1 removal, but under HKEY_CURRENT_USER, on both the 32 Bit and
+            ' 64 Bit paths and whatever chksetup says.
+            Dim key As Microsoft.Win32.RegistryKey
+            key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
+            If key Is Nothing Then
             Else
-                Dim regKey As Microsoft.Win32.RegistryKey
-                regKey = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True)
-                ' DeleteValue throws here if ScreenSaveActive, ScreenSaveIsSecure or
-                ' ScreenSaveTimeOut is absent, and the key is then left open.
-                regKey.DeleteValue("SCRNSAVE.EXE")
-                regKey.DeleteValue("ScreenSaveActive")
-                regKey.DeleteValue("ScreenSaveIsSecure")
-                regKey.DeleteValue("ScreenSaveTimeOut")
-                regKey.Close()
+                Dim keyValue As Object = key.GetValue("SCRNSAVE.EXE")
+                If keyValue Is Nothing Then
+                    key.Close()
+                Else
+                    Dim regKey As Microsoft.Win32.RegistryKey
+                    regKey = key
+                    ' A value that is absent is skipped.
+                    regKey.DeleteValue("SCRNSAVE.EXE", False)
+                    regKey.DeleteValue("ScreenSaveActive", False)
+                    regKey.DeleteValue("ScreenSaveIsSecure", False)
+                    regKey.DeleteValue("ScreenSaveTimeOut", False)
+                    regKey.Close()
+                End If
             End If
-        End If
+        Catch ex As Exception
+            MsgBox("There was an error removing the screensaver. Close the application and try running setup as Administrator.")
+        End Try
     End Sub
 
     ''' <summary>

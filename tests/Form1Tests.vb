@@ -122,17 +122,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub UninstallRemovesFilesAndDefaultValues()
+    Public Sub UninstallAfterInstallWithScreensaverOptionRemovesFilesAndTheCurrentUsersValue()
         ShowForm()
         Click("Button1")
-        Dim installed = {"W8Clockv2.scr", "W8Clockv2Settings.exe", "W8Clockv2Settings.txt", "AxInterop.WMPLib.dll", "Interop.WMPLib.dll"}
-        For Each name In installed
-            IO.File.WriteAllText(InSystem32(name), "v2")
-        Next
         SetScreensaverValues()
+        CType(form.Controls("chksetup"), CheckBox).Checked = True
+        Click("btncontinue")
+        IO.File.WriteAllText(InSystem32("W8Clockv2Settings.txt"), "settings")
         Click("Button1")
         Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(windir, "System32")))
-        Assert.Equal(0, ScreensaverValueCount())
+        Assert.Null(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\Control Panel\Desktop", "SCRNSAVE.EXE", Nothing))
+        Assert.Equal(ScreensaverValues.Length, ScreensaverValueCount())
     End Sub
 
     <Fact>
