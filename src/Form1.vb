@@ -45,18 +45,18 @@ Public Class Form1
                         key = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True)
                         If key Is Nothing Then
                         Else
-                            Dim keyValue As Object = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True).GetValue("SCRNSAVE.EXE")
+                            Dim keyValue As Object = key.GetValue("SCRNSAVE.EXE")
                             If keyValue Is Nothing Then
+                                key.Close()
                             Else
                                 Dim regKey As Microsoft.Win32.RegistryKey
-                                regKey = Microsoft.Win32.Registry.Users.OpenSubKey(".Default\Control Panel\Desktop", True)
-                                ' Only SCRNSAVE.EXE is checked for first. DeleteValue throws if
-                                ' any of the next three values is missing, and the remaining
-                                ' deletes are then skipped.
-                                regKey.DeleteValue("SCRNSAVE.EXE")
-                                regKey.DeleteValue("ScreenSaveActive")
-                                regKey.DeleteValue("ScreenSaveIsSecure")
-                                regKey.DeleteValue("ScreenSaveTimeOut")
+                                regKey = key
+                                ' Only SCRNSAVE.EXE is checked for first. Any of the next three
+                                ' values that is missing is skipped.
+                                regKey.DeleteValue("SCRNSAVE.EXE", False)
+                                regKey.DeleteValue("ScreenSaveActive", False)
+                                regKey.DeleteValue("ScreenSaveIsSecure", False)
+                                regKey.DeleteValue("ScreenSaveTimeOut", False)
                                 regKey.Close()
                             End If
                         End If
