@@ -259,7 +259,7 @@ Public Class Form1
     ''' Opens the donation page in the default browser.
     ''' </summary>
     Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
-        Process.Start("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donate@mail.example&item_name=Image//www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donate@mail.example&item_name=W8Clockv2 Screensaver    Thank You for your Contribution&&no_shipping=0&no_note=0&currency_code=USD&lc=US&bn=PP%2dDonationsBF&charset=UTF%2d8")
+        Process.Start("https://www.paypal.com/cgi-bin/webscr?cmd=_donations&business=donate@mail.example&item_name=W8Clockv2%20Screensaver%20%20%20%20Thank%20You%20for%20your%20Contribution&no_shipping=0&no_note=0&currency_code=USD&lc=US&bn=PP%2dDonationsBF&charset=UTF%2d8")
     End Sub
 
     ''' <summary>
