@@ -49,15 +49,13 @@ Public Class Form1
                             If keyValue Is Nothing Then
                                 key.Close()
                             Else
-                                Dim regKey As Microsoft.Win32.RegistryKey
-                                regKey = key
                                 ' Only SCRNSAVE.EXE is checked for first. Any of the next three
                                 ' values that is missing is skipped.
-                                regKey.DeleteValue("SCRNSAVE.EXE", False)
-                                regKey.DeleteValue("ScreenSaveActive", False)
-                                regKey.DeleteValue("ScreenSaveIsSecure", False)
-                                regKey.DeleteValue("ScreenSaveTimeOut", False)
-                                regKey.Close()
+                                key.DeleteValue("SCRNSAVE.EXE", False)
+                                key.DeleteValue("ScreenSaveActive", False)
+                                key.DeleteValue("ScreenSaveIsSecure", False)
+                                key.DeleteValue("ScreenSaveTimeOut", False)
+                                key.Close()
                             End If
                         End If
                     End If
@@ -240,14 +238,12 @@ Public Class Form1
                 If keyValue Is Nothing Then
                     key.Close()
                 Else
-                    Dim regKey As Microsoft.Win32.RegistryKey
-                    regKey = key
                     ' A value that is absent is skipped.
-                    regKey.DeleteValue("SCRNSAVE.EXE", False)
-                    regKey.DeleteValue("ScreenSaveActive", False)
-                    regKey.DeleteValue("ScreenSaveIsSecure", False)
-                    regKey.DeleteValue("ScreenSaveTimeOut", False)
-                    regKey.Close()
+                    key.DeleteValue("SCRNSAVE.EXE", False)
+                    key.DeleteValue("ScreenSaveActive", False)
+                    key.DeleteValue("ScreenSaveIsSecure", False)
+                    key.DeleteValue("ScreenSaveTimeOut", False)
+                    key.Close()
                 End If
             End If
         Catch ex As Exception
